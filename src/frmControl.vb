@@ -615,6 +615,8 @@ Public Class frmControl
                 e.Handled = True
                 Exit Sub
             End If
+            ' Mono's grid has no copy of its own, so the selected cells are copied here.
+            If dgv.SelectedCells.Count > 0 Then Clipboard.SetDataObject(dgv.GetClipboardContent())
         End If
         '[Del]キー、[Back]キー、[Ctrl] + [X]キー、[Ctrl] + [V]キーが押された時の処理
         If e.KeyCode = Keys.Delete Or e.KeyCode = Keys.Back Or (e.Modifiers And Keys.Control) = Keys.Control And e.KeyCode = Keys.X Then
@@ -770,7 +772,8 @@ Public Class frmControl
         End Try
     End Sub
 
-    Private Sub DataGridView2_CellMouseUp(sender As Object, e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles DataGridView2.CellMouseUp
+    ' Mono raises CellMouseUp over cells only; MouseUp also catches a click on a row header.
+    Private Sub DataGridView2_CellMouseUp(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles DataGridView2.CellMouseUp, DataGridView2.MouseUp
         Dim dgv As DataGridView = DirectCast(sender, DataGridView)
 
         '○シーケンスビューアの表示
@@ -814,7 +817,8 @@ Public Class frmControl
 
         Try
             'データがコミットされていないときはデータのチェックを行わない
-            If (e.RowIndex = dgv.NewRowIndex) OrElse (dgv.IsCurrentCellDirty = False) Then
+            ' Mono never sets IsCurrentCellDirty, so an open editor stands for an uncommitted edit.
+            If (e.RowIndex = dgv.NewRowIndex) OrElse (dgv.IsCurrentCellInEditMode = False) Then
                 Exit Sub
             End If
 
@@ -954,7 +958,8 @@ Public Class frmControl
         Me.txtLoopNum.Text = (RetVal).ToString("0")
     End Sub
 
-    Private Sub cmbPolar_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbPolar.TextChanged
+    ' A DropDownList raises no TextChanged under Mono, so the handlers follow SelectedIndexChanged.
+    Private Sub cmbPolar_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbPolar.SelectedIndexChanged
         'データがなければ
         If String.IsNullOrEmpty(SeqDataCol0(0)) Then
             Exit Sub
@@ -983,7 +988,7 @@ Public Class frmControl
 
     End Sub
 
-    Private Sub cmbBitmode_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbBitmode.TextChanged
+    Private Sub cmbBitmode_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbBitmode.SelectedIndexChanged
         ' When row 0 is empty, later rows keep their old colors after a bit-mode change.
         If String.IsNullOrEmpty(SeqDataCol0(0)) Then
             Exit Sub

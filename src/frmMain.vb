@@ -81,7 +81,7 @@ Public Class frmMain
     ''-------------------------------------------------------------------------------
     Public Sub FormRename(ByVal str As String)
         ''フォームのタイトルを再設定する
-        Dim Idx As Integer = str.LastIndexOf("\")
+        Dim Idx As Integer = str.LastIndexOfAny({"\"c, "/"c})
         Dim FileVerInfo As System.Diagnostics.FileVersionInfo = System.Diagnostics.FileVersionInfo.GetVersionInfo(System.Reflection.Assembly.GetExecutingAssembly().Location)
         If (0 <= Idx) Then
             Me.Text = "シーケンス動作設定ソフトウェア ver. " & FileVerInfo.FileVersion & " - " & str.Remove(0, Idx + 1)

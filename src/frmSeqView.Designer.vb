@@ -308,6 +308,10 @@ Partial Class frmSeqView
         Me.DacLineColor.Size = New System.Drawing.Size(151, 24)
         Me.DacLineColor.Text = "DAC波形"
         '
+        'ToolTip1
+        '
+        Me.ToolTip1.ShowAlways = True
+        '
         'ChartProgView
         '
         Me.ChartProgView.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _

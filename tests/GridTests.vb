@@ -1,0 +1,103 @@
+Imports WindowsApplication
+
+Public Class GridTests
+    Inherits ProgramTest
+
+    <Fact>
+    Public Sub TypedEntriesAreCorrectedColouredAndFollowedByTheViewer()
+        TypeRows(("70000", "abc"), ("100", "1.23456"), ("-40000", "2"))
+
+        Assert.Equal({"65535", "100", "-32000"}, ControlWindow.SeqDataCol0.Take(3))
+        Assert.Equal({"0.001", "1.235", "2.0"}, ControlWindow.SeqDataCol1.Take(3))
+        Assert.True(ControlWindow.mblnSeqEdit)
+        Assert.Equal("65535", Grid(0, 0).Value)
+        Assert.Equal(Color.Red, Grid(0, 0).Style.BackColor)
+        Assert.Equal("100", Grid(0, 1).Value)
+        Assert.Equal(Color.White, Grid(0, 1).Style.BackColor)
+        ' 65535 is out of the 16bit Polar range, so the viewer shows no sequence.
+        Assert.Single(Viewer.ChartProgView.Series(2).Points)
+
+        Type(0, 0, "500")
+        Dim steps = Viewer.ChartProgView.Series(2).Points.Select(Function(p) (Math.Round(p.XValue, 3), p.YValues(0)))
+        Assert.Equal({(0, 500), (0.001, 500), (0.001, 100), (1.236, 100), (1.236, -32000), (3.236, -32000), (3.236, 0)}, steps)
+    End Sub
+
+    <Theory>
+    <InlineData(0, "12a", Nothing)>
+    <InlineData(0, "1.5", Nothing)>
+    <InlineData(1, "10000", "9999.999")>
+    <InlineData(1, "0.0001", "0.001")>
+    Public Sub EntriesThatAreNotWholeDacValuesAreClearedAndTimesAreKeptInRange(column As Integer, entry As String, stored As String)
+        ControlWindow.CellDataCheck(column, 0, entry)
+        Assert.Equal(stored, If(column = 0, ControlWindow.SeqDataCol0(0), ControlWindow.SeqDataCol1(0)))
+    End Sub
+
+    <Fact>
+    Public Sub BitmodeAndPolarRecolourTheDacCellsAndRecheckTheSequence()
+        TypeRows(("3000", "1"), ("100", "1"))
+        Assert.Equal(5, Viewer.ChartProgView.Series(2).Points.Count)
+
+        ControlWindow.cmbBitmode.SelectedIndex = 1
+        Assert.Equal(Color.Red, Grid(0, 0).Style.BackColor)
+        Assert.Equal(Color.White, Grid(0, 1).Style.BackColor)
+        Assert.Single(Viewer.ChartProgView.Series(2).Points)
+
+        ControlWindow.cmbPolar.SelectedIndex = 0
+        Assert.Equal(Color.White, Grid(0, 0).Style.BackColor)
+        Assert.Equal(5, Viewer.ChartProgView.Series(2).Points.Count)
+    End Sub
+
+    <Fact>
+    Public Sub LoopsBoxTakesDigitsOnlyAndIsClampedWhenLeft()
+        Dim box As TextBox = ControlWindow.txtLoopNum
+        Dim letter As New KeyPressEventArgs("a"c)
+        Raise(box, "OnKeyPress", letter)
+        Assert.True(letter.Handled)
+        Dim digit As New KeyPressEventArgs("7"c)
+        Raise(box, "OnKeyPress", digit)
+        Assert.False(digit.Handled)
+
+        For Each entry In {("99999", "65535"), ("", "0"), ("120", "120")}
+            box.Text = entry.Item1
+            Raise(box, "OnLostFocus", EventArgs.Empty)
+            Assert.Equal(entry.Item2, box.Text)
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub DeleteClearsTheSelectedCellsAndCtrlVPastesTabAndLineSeparatedText()
+        TypeRows(("100", "1"), ("200", "2"))
+        Grid.ClearSelection()
+        Grid(0, 1).Selected = True
+        Raise(Grid, "OnKeyDown", New KeyEventArgs(Keys.Delete))
+        Assert.Null(ControlWindow.SeqDataCol0(1))
+        Assert.Equal("2.0", ControlWindow.SeqDataCol1(1))
+
+        Clipboard.SetText("300" & vbTab & "3" & vbNewLine & "400" & vbTab & "4" & vbNewLine)
+        Grid.CurrentCell = Grid(0, 1)
+        Raise(Grid, "OnKeyDown", New KeyEventArgs(Keys.Control Or Keys.V))
+        Assert.Equal({"100", "300", "400"}, ControlWindow.SeqDataCol0.Take(3))
+        Assert.Equal({"1.0", "3", "4"}, ControlWindow.SeqDataCol1.Take(3))
+        Assert.Equal(2, ControlWindow.intSeqEnd)
+    End Sub
+
+    <Fact>
+    Public Sub CtrlXCutsAndCtrlCCopiesTheSelectedCells()
+        TypeRows(("100", "1"), ("200", "2"))
+        Grid.ClearSelection()
+        Grid(0, 0).Selected = True
+        Grid(1, 0).Selected = True
+        Raise(Grid, "OnKeyDown", New KeyEventArgs(Keys.Control Or Keys.X))
+        Assert.Equal("100" & vbTab & "1.0" & vbNewLine, Clipboard.GetText())
+        Assert.Null(ControlWindow.SeqDataCol0(0))
+        Assert.Null(ControlWindow.SeqDataCol1(0))
+
+        Grid.ClearSelection()
+        Grid.Rows(1).Selected = True
+        Raise(Grid, "OnKeyDown", New KeyEventArgs(Keys.Control Or Keys.C))
+        Raise(Grid, "OnKeyUp", New KeyEventArgs(Keys.Control Or Keys.C))
+        ' The copied row loses its empty row header, e.g. the tab in front of 200.
+        Assert.Equal("200" & vbTab & "2.0" & vbNewLine, Clipboard.GetText())
+        Assert.Equal("200", ControlWindow.SeqDataCol0(1))
+    End Sub
+End Class
