@@ -615,8 +615,8 @@ Public Class frmControl
                 e.Handled = True
                 Exit Sub
             End If
-            ' Mono's grid has no copy of its own, so the selected cells are copied here.
-            If dgv.SelectedCells.Count > 0 Then Clipboard.SetDataObject(dgv.GetClipboardContent())
+            ' Mono's grid has no copy of its own, so the selected cells are copied here; Mono ends its lines with vbLf alone.
+            If dgv.SelectedCells.Count > 0 Then Clipboard.SetText(Regex.Replace(dgv.GetClipboardContent().GetText(), "\r?\n", vbNewLine))
         End If
         '[Del]キー、[Back]キー、[Ctrl] + [X]キー、[Ctrl] + [V]キーが押された時の処理
         If e.KeyCode = Keys.Delete Or e.KeyCode = Keys.Back Or (e.Modifiers And Keys.Control) = Keys.Control And e.KeyCode = Keys.X Then
@@ -628,7 +628,8 @@ Public Class frmControl
                         e.Handled = True
                         Exit Sub
                     End If
-                    Clipboard.SetDataObject(dgv.GetClipboardContent())
+                    ' Mono's GetClipboardContent ends lines with vbLf alone, where Windows writes vbNewLine.
+                    Clipboard.SetText(Regex.Replace(dgv.GetClipboardContent().GetText(), "\r?\n", vbNewLine))
                     With Clipboard.GetDataObject()
                         'クリップボードからデータを取得
                         Dim stringTmp As String = CStr(.GetData(DataFormats.UnicodeText))
@@ -817,8 +818,8 @@ Public Class frmControl
 
         Try
             'データがコミットされていないときはデータのチェックを行わない
-            ' Mono never sets IsCurrentCellDirty, so an open editor stands for an uncommitted edit.
-            If (e.RowIndex = dgv.NewRowIndex) OrElse (dgv.IsCurrentCellInEditMode = False) Then
+            ' Mono never sets IsCurrentCellDirty, so an open editor whose value changed stands for an uncommitted edit.
+            If (e.RowIndex = dgv.NewRowIndex) OrElse (dgv.IsCurrentCellInEditMode = False) OrElse Not DirectCast(dgv.EditingControl, IDataGridViewEditingControl).EditingControlValueChanged Then
                 Exit Sub
             End If
 
@@ -848,10 +849,17 @@ Public Class frmControl
         Dim dgv As DataGridView = DirectCast(sender, DataGridView)
         Dim ColIndex As Integer = dgv.CurrentCellAddress.X
         Dim RowIndex As Integer = dgv.CurrentCellAddress.Y
+        ' Mono begins editing on a letter or digit held with Ctrl, which Windows never does.
+        If (ModifierKeys And Keys.Control) = Keys.Control Then e.Cancel = True : Exit Sub
 
         dgv(ColIndex, RowIndex).Style.ForeColor() = Color.Black
         dgv(ColIndex, RowIndex).Style.BackColor() = Color.White
 
+    End Sub
+
+    ' Windows repaints a cell whose style changes; Mono only raises CellStyleChanged.
+    Private Sub DataGridView2_CellStyleChanged(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridView2.CellStyleChanged
+        DataGridView2.InvalidateCell(e.ColumnIndex, e.RowIndex)
     End Sub
 
     Private Sub DataGridView2_CellValueNeeded(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellValueEventArgs) Handles DataGridView2.CellValueNeeded

@@ -5,10 +5,11 @@ Public Class GridTests
 
     <Fact>
     Public Sub TypedEntriesAreCorrectedColouredAndFollowedByTheViewer()
-        TypeRows(("70000", "abc"), ("100", "1.23456"), ("-40000", "2"))
+        ' Row 4's time editor is opened and left unchanged, so its time stays empty.
+        TypeRows(("70000", "abc"), ("100", "1.23456"), ("-40000", "2"), ("50", Nothing))
 
-        Assert.Equal({"65535", "100", "-32000"}, ControlWindow.SeqDataCol0.Take(3))
-        Assert.Equal({"0.001", "1.235", "2.0"}, ControlWindow.SeqDataCol1.Take(3))
+        Assert.Equal({"65535", "100", "-32000", "50"}, ControlWindow.SeqDataCol0.Take(4))
+        Assert.Equal({"0.001", "1.235", "2.0", Nothing}, ControlWindow.SeqDataCol1.Take(4))
         Assert.True(ControlWindow.mblnSeqEdit)
         Assert.Equal("65535", Grid(0, 0).Value)
         Assert.Equal(Color.Red, Grid(0, 0).Style.BackColor)
@@ -34,7 +35,7 @@ Public Class GridTests
 
     <Fact>
     Public Sub BitmodeAndPolarRecolourTheDacCellsAndRecheckTheSequence()
-        TypeRows(("3000", "1"), ("100", "1"))
+        TypeRows(("3000", "1"), ("100", "1"), ("50", Nothing))
         Assert.Equal(5, Viewer.ChartProgView.Series(2).Points.Count)
 
         ControlWindow.cmbBitmode.SelectedIndex = 1
@@ -82,22 +83,28 @@ Public Class GridTests
     End Sub
 
     <Fact>
-    Public Sub CtrlXCutsAndCtrlCCopiesTheSelectedCells()
+    Public Sub CtrlCCopiesAndCtrlVPastesTwoWholeRowsAndCtrlXCutsThem()
         TypeRows(("100", "1"), ("200", "2"))
         Grid.ClearSelection()
-        Grid(0, 0).Selected = True
-        Grid(1, 0).Selected = True
-        Raise(Grid, "OnKeyDown", New KeyEventArgs(Keys.Control Or Keys.X))
-        Assert.Equal("100" & vbTab & "1.0" & vbNewLine, Clipboard.GetText())
-        Assert.Null(ControlWindow.SeqDataCol0(0))
-        Assert.Null(ControlWindow.SeqDataCol1(0))
-
-        Grid.ClearSelection()
+        Grid.Rows(0).Selected = True
         Grid.Rows(1).Selected = True
         Raise(Grid, "OnKeyDown", New KeyEventArgs(Keys.Control Or Keys.C))
         Raise(Grid, "OnKeyUp", New KeyEventArgs(Keys.Control Or Keys.C))
-        ' The copied row loses its empty row header, e.g. the tab in front of 200.
-        Assert.Equal("200" & vbTab & "2.0" & vbNewLine, Clipboard.GetText())
-        Assert.Equal("200", ControlWindow.SeqDataCol0(1))
+        ' The copied rows lose their empty row headers, e.g. the tab in front of 100.
+        Dim rows As String = "100" & vbTab & "1.0" & vbNewLine & "200" & vbTab & "2.0" & vbNewLine
+        Assert.Equal(rows, Clipboard.GetText())
+
+        Grid.CurrentCell = Grid(0, 2)
+        Raise(Grid, "OnKeyDown", New KeyEventArgs(Keys.Control Or Keys.V))
+        Assert.Equal({"100", "200", "100", "200"}, ControlWindow.SeqDataCol0.Take(4))
+        Assert.Equal({"1.0", "2.0", "1.0", "2.0"}, ControlWindow.SeqDataCol1.Take(4))
+
+        Grid.ClearSelection()
+        Grid.Rows(2).Selected = True
+        Grid.Rows(3).Selected = True
+        Raise(Grid, "OnKeyDown", New KeyEventArgs(Keys.Control Or Keys.X))
+        Assert.Equal(rows, Clipboard.GetText())
+        Assert.Equal({"100", "200", Nothing, Nothing}, ControlWindow.SeqDataCol0.Take(4))
+        Assert.Equal(1, ControlWindow.intSeqEnd)
     End Sub
 End Class

@@ -79,11 +79,11 @@ Public MustInherit Class ProgramTest
     Protected ReadOnly Viewer As frmSeqView = Forms.frmSeqView
     Protected ReadOnly Grid As DataGridView = ControlWindow.DataGridView2
 
-    ''' <summary>Types text into a grid cell and leaves it, as a user does.</summary>
+    ''' <summary>Types text into a grid cell and leaves it, as a user does; Nothing leaves the opened editor unchanged.</summary>
     Protected Sub Type(row As Integer, column As Integer, text As String)
         Grid.CurrentCell = Grid(column, row)
         Grid.BeginEdit(True)
-        Grid.EditingControl.Text = text
+        If text IsNot Nothing Then Grid.EditingControl.Text = text
         Grid.EndEdit()
     End Sub
 
