@@ -112,8 +112,9 @@ Public Class CSequenceFile
                             ' Drops a trailing decimal part, e.g. "12.50" becomes "12".
                             frmControl.SeqDataCol0(i - 5) = Regex.Replace(rows(0), "\.[0-9]+$", "")
                             ' The file holds time × 1000, e.g. "1500" is shown as 1.5 in
-                            ' dbl_TIME_FORMAT.
-                            frmControl.SeqDataCol1(i - 5) = (Double.Parse(rows(1)) / 1000).ToString(frmControl.dbl_TIME_FORMAT)
+                            ' dbl_TIME_FORMAT. An empty time, as Save writes an empty cell, stays
+                            ' empty.
+                            If rows(1) <> "" Then frmControl.SeqDataCol1(i - 5) = (Double.Parse(rows(1)) / 1000).ToString(frmControl.dbl_TIME_FORMAT)
                         End If
                     Next
                     Flag = True
@@ -139,6 +140,8 @@ Public Class CSequenceFile
         enddatanum = frmControl.Check_Seq_End() + 1
         Try
             Dim encoding As Encoding = encoding.GetEncoding(CsvEncoding)
+            ' Summed before the old file is deleted, so a loop count that does not parse leaves it.
+            Dim checkSum As Long = CheckSum_FourBytes(bin)
             'ファイルがあるときは削除してから保存
             If File.Exists(filename) Then
                 File.Delete(filename)
@@ -180,7 +183,7 @@ Public Class CSequenceFile
                 bin = bin.Concat(encoding.GetBytes(str)).ToArray()
             Next
             'チェックサム
-            sw.WriteLine(CheckSum_FourBytes(bin).ToString("x") + sp)
+            sw.WriteLine(checkSum.ToString("x") + sp)
             Flag = True
             Exit Try
         Catch ex As Exception
@@ -239,6 +242,6 @@ Public Class CSequenceFile
             End If
         Next
         ' Keeps the low 32 bits; Save writes them as lowercase hex, e.g. 500 is written as "1f4".
-        Return (checkSum And &HFFFFFFFF)
+        Return (checkSum And &HFFFFFFFFL)
     End Function
 End Class

@@ -723,6 +723,7 @@ Public Class frmControl
                 blnSeqDownCtrV = False
                 blnSeqCheckCell = True
                 Call frmMain.EndControlUpdate(dgv)
+                mblnSeqEdit = True
                 Call Me.UpdateSequenceViewer()
             End With
         End If

@@ -262,10 +262,9 @@ Public Class frmMain
         End If
 
         ''ファイル名を取得できたらファイルに書き込み保存開始
-        cSeqFile.Save(FileName)     ''シーケンス動作設定をファイルに保存する
+        If Not cSeqFile.Save(FileName) Then Exit Sub     ''シーケンス動作設定をファイルに保存する
 
-        ' Save returns no result here. The title and edit flag are updated as soon as Save
-        ' returns.
+        ' A failed Save, whose message is already shown, leaves the title and edit flag.
         sbSequenceFileName.Clear()
         sbSequenceFileName.Append(FileName)     ''データファイル名(タイトル)を更新
         Me.FormRename(sbSequenceFileName.ToString)

@@ -208,6 +208,8 @@ Public Class frmSeqView
             arrayDGDac(i) = frmControl.arraySeqDGDac(i)
             arrayDGTime(i) = frmControl.arraySeqDGTime(i)
         Next
+        ' After the last step the line drops to 0, not to a value left from a longer sequence.
+        arrayDGDac(intProgEnd + 1) = 0
 
         ' The leading point at time 0 carries the first value from the left edge to the first step
         ' time.
@@ -219,8 +221,8 @@ Public Class frmSeqView
             ' Each step adds two points at the same time, first its own value and then the next
             ' one, so the line jumps vertically and draws a step. With times 1, 3 and values 5, 8
             ' the points are (0,5), (1,5), (1,8), (3,8), (3, value after the last step). The last
-            ' pass reads element intProgEnd + 1, so the arrays must hold one entry beyond the last
-            ' step.
+            ' pass reads element intProgEnd + 1, set to 0 above, so the arrays must hold one entry
+            ' beyond the last step.
             seriesDac.Points.AddXY(arrayDGTime(i), arrayDGDac(i))
             seriesDac.Points.AddXY(arrayDGTime(i), arrayDGDac(i + intSetDacTime))
         Next

@@ -74,12 +74,15 @@ Public Class GridTests
         Assert.Null(ControlWindow.SeqDataCol0(1))
         Assert.Equal("2.0", ControlWindow.SeqDataCol1(1))
 
+        ' As after Open or Save, so that only the paste can mark the sequence edited.
+        ControlWindow.mblnSeqEdit = False
         Clipboard.SetText("300" & vbTab & "3" & vbNewLine & "400" & vbTab & "4" & vbNewLine)
         Grid.CurrentCell = Grid(0, 1)
         Raise(Grid, "OnKeyDown", New KeyEventArgs(Keys.Control Or Keys.V))
         Assert.Equal({"100", "300", "400"}, ControlWindow.SeqDataCol0.Take(3))
         Assert.Equal({"1.0", "3", "4"}, ControlWindow.SeqDataCol1.Take(3))
         Assert.Equal(2, ControlWindow.intSeqEnd)
+        Assert.True(ControlWindow.mblnSeqEdit)
     End Sub
 
     <Fact>

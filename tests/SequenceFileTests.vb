@@ -9,15 +9,15 @@ Public Class SequenceFileTests
     <Fact>
     Public Sub OpenLoadsTheGridLoopsBitmodeAndPolarAndShowsTheFileName()
         Dim file As String = Path.Combine(Folder, "open.csv")
-        IO.File.WriteAllLines(file, {"AP_SQDATA,", "3,", "1,", "1,", "2,", "100,1500,", "12.50,250,", "5f0,"})
+        IO.File.WriteAllLines(file, {"AP_SQDATA,", "3,", "1,", "1,", "3,", "100,1500,", "12.50,250,", "300,,", "5f0,"})
 
         Answer(AddressOf Main.tsmiSeqOpen.PerformClick, Press("Open", file))
 
         Assert.EndsWith(" - open.csv", Main.Text)
         Assert.Equal("3", ControlWindow.txtLoopNum.Text)
         Assert.Equal({1, 1}, {ControlWindow.cmbBitmode.SelectedIndex, ControlWindow.cmbPolar.SelectedIndex})
-        Assert.Equal({"100", "12"}, ControlWindow.SeqDataCol0.Take(2))
-        Assert.Equal({"1.5", "0.25"}, ControlWindow.SeqDataCol1.Take(2))
+        Assert.Equal({"100", "12", "300"}, ControlWindow.SeqDataCol0.Take(3))
+        Assert.Equal({"1.5", "0.25", Nothing}, ControlWindow.SeqDataCol1.Take(3))
         Assert.Equal(5, Viewer.ChartProgView.Series(2).Points.Count)
     End Sub
 
@@ -45,6 +45,15 @@ Public Class SequenceFileTests
         Assert.Equal({"AP_SQDATA,", "3,", "2,", "1,", "3,", "100,1500,", "2000,2000,", "-500,500,", "9294b6d1,"}, IO.File.ReadAllLines(file))
         Assert.EndsWith(" - saved.csv", Main.Text)
         Assert.False(ControlWindow.mblnSeqEdit)
+
+        ' An empty loops box fails the save before an earlier file is touched.
+        ControlWindow.txtLoopNum.Text = ""
+        Dim kept As String = Path.Combine(Folder, "kept.csv")
+        IO.File.WriteAllText(kept, "kept")
+        Dim said = Answer(AddressOf Main.tsmiSeqSave.PerformClick, Press("Save", kept), Press("OK"), Press("OK"))
+        Assert.EndsWith(" SaveEditFile:Exception", said.Last())
+        Assert.Equal("kept", IO.File.ReadAllText(kept))
+        Assert.EndsWith(" - saved.csv", Main.Text)
     End Sub
 
     <Theory>

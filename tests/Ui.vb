@@ -41,7 +41,8 @@ Friend Module Ui
                 Dim message As FieldInfo = dialog.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic)
                 said.Add(If(message Is Nothing, dialog.Text, CStr(message.GetValue(dialog))))
                 ' A window that no reply was given for is closed, so that the test fails instead of waiting.
-                If said.Count > replies.Length Then dialog.Close() Else replies(said.Count - 1)(dialog)
+                ' The reply runs after this tick, so that a window it opens is answered by the next ones.
+                If said.Count > replies.Length Then dialog.Close() Else dialog.BeginInvoke(replies(said.Count - 1), dialog)
             End Sub
         timer.Start()
         Try
