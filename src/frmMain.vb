@@ -84,9 +84,9 @@ Public Class frmMain
         Dim Idx As Integer = str.LastIndexOfAny({"\"c, "/"c})
         Dim FileVerInfo As System.Diagnostics.FileVersionInfo = System.Diagnostics.FileVersionInfo.GetVersionInfo(System.Reflection.Assembly.GetExecutingAssembly().Location)
         If (0 <= Idx) Then
-            Me.Text = "シーケンス動作設定ソフトウェア ver. " & FileVerInfo.FileVersion & " - " & str.Remove(0, Idx + 1)
+            Me.Text = APP_NAME & " ver. " & FileVerInfo.FileVersion & " - " & str.Remove(0, Idx + 1)
         Else
-            Me.Text = "シーケンス動作設定ソフトウェア ver. " & FileVerInfo.FileVersion & " - " & "( )"
+            Me.Text = APP_NAME & " ver. " & FileVerInfo.FileVersion & " - " & "( )"
         End If
     End Sub
 
