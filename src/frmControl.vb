@@ -470,7 +470,6 @@ Public Class frmControl
         Dim arrayTime As Double = 0.0R
         Dim dac_min As Integer
         Dim dac_max As Integer
-        Dim Dgv As DataGridView
         Dim i As Integer
 
         ' Only rows up to the first gap are checked, and rows after the gap never affect the
@@ -480,8 +479,6 @@ Public Class frmControl
         If intSeqEndTmp = -1 Then
             Return -1   'シーケンス無し（有効行無し
         End If
-
-        Dgv = Me.DataGridView2
 
         '不正な値が無いかチェック
         GetDacScale(Me.cmbPolar.SelectedIndex, Me.cmbBitmode.SelectedIndex, dac_min, dac_max)
@@ -568,7 +565,6 @@ Public Class frmControl
 #Region "シーケンス編集中(オリジナル･イベント)"
 
     Private Sub frmControl_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
-        Dim osinfo As OperatingSystem = Environment.OSVersion
         'コンボボックスの初期値を設定する
         Me.cmbBitmode.SelectedIndex = 2
         Me.cmbPolar.SelectedIndex = 1
@@ -715,7 +711,7 @@ Public Class frmControl
                             End Select
                             ' Selecting the pasted cells lets ChangeBackColorSequenceViewer
                             ' highlight those steps.
-                            DirectCast(dgv(ColIndex + x, RowIndex + y), System.Windows.Forms.DataGridViewCell).Selected = True
+                            dgv(ColIndex + x, RowIndex + y).Selected = True
                         End If
                     Next
                 Next
@@ -776,8 +772,6 @@ Public Class frmControl
 
     ' Mono raises CellMouseUp over cells only; MouseUp also catches a click on a row header.
     Private Sub DataGridView2_CellMouseUp(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles DataGridView2.CellMouseUp, DataGridView2.MouseUp
-        Dim dgv As DataGridView = DirectCast(sender, DataGridView)
-
         '○シーケンスビューアの表示
         If frmSeqView.Visible Then
             ' Clears the old highlight, then redraws it for the rows now selected.
@@ -865,13 +859,10 @@ Public Class frmControl
 
     Private Sub DataGridView2_CellValueNeeded(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellValueEventArgs) Handles DataGridView2.CellValueNeeded
         Dim dgv As DataGridView = DirectCast(sender, DataGridView)
-        Dim ColIndex As Integer = dgv.CurrentCellAddress.X
-        Dim RowIndex As Integer = dgv.CurrentCellAddress.Y
         Dim blnTimeCellValue As Boolean
         Dim unDacMax As Integer
         Dim unDacMin As Integer
         Dim dblRunTime As Double
-        Dim strNRm As String
 
         '仮想モードでセルの値が要求されているときに、既に編集中の場合は、
         'e.Valueに値を設定する必要はありません
@@ -895,7 +886,6 @@ Public Class frmControl
                         Exit Sub
                     End If
 
-                    strNRm = "0"
                     Call GetDacScale(Me.cmbPolar.SelectedIndex, Me.cmbBitmode.SelectedIndex, unDacMin, unDacMax)
                     e.Value = SeqDataCol0(e.RowIndex)
                     Dim unDac As Integer
