@@ -402,7 +402,7 @@ Public Class frmControl
     Sub CellDataCheck(ByVal col As Integer, ByVal row As Integer, ByVal strValue As String)
         Dim dblVal As Double
         Dim intVal As Integer
-        Dim strNRm As String = "0"
+        Dim strDacFormat As String = "0"
 
         mblnSeqEdit = True
 
@@ -425,11 +425,11 @@ Public Class frmControl
                 If blnSeqCheckCell = True Then
                     '符号や大きさがおかしい場合は変換する
                     If intVal < SEQ_POL_16_DAC_MIN Then
-                        SeqDataCol0(row) = Format(SEQ_POL_16_DAC_MIN, strNRm)
+                        SeqDataCol0(row) = Format(SEQ_POL_16_DAC_MIN, strDacFormat)
                     ElseIf SEQ_NPOL_16_DAC_MAX < intVal Then
-                        SeqDataCol0(row) = Format(SEQ_NPOL_16_DAC_MAX, strNRm)
+                        SeqDataCol0(row) = Format(SEQ_NPOL_16_DAC_MAX, strDacFormat)
                     Else
-                        SeqDataCol0(row) = Format(intVal, strNRm)
+                        SeqDataCol0(row) = Format(intVal, strDacFormat)
                     End If
                 End If
             Case 1
@@ -683,8 +683,8 @@ Public Class frmControl
                 'クリップボードからデータを取得
                 Dim stringTmp As String = CStr(.GetData(DataFormats.UnicodeText))
 
-                ' Both flags stay changed until 866, so pasted text goes into the arrays raw.
-                ' Invalid values show up only as red cells.
+                ' Both flags stay changed until the paste is done, so pasted text goes into the arrays
+                ' raw. Invalid values show up only as red cells.
                 blnSeqCheckCell = False
                 blnSeqDownCtrV = True
                 '改行やタブで分割されているのを配列に取り込む
@@ -958,7 +958,7 @@ Public Class frmControl
     End Sub
 
     ' A DropDownList raises no TextChanged under Mono, so the handlers follow SelectedIndexChanged.
-    Private Sub cmbPolar_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbPolar.SelectedIndexChanged
+    Private Sub cmbPolar_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbPolar.SelectedIndexChanged
         'データがなければ
         If String.IsNullOrEmpty(SeqDataCol0(0)) Then
             Exit Sub
@@ -987,7 +987,7 @@ Public Class frmControl
 
     End Sub
 
-    Private Sub cmbBitmode_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbBitmode.SelectedIndexChanged
+    Private Sub cmbBitmode_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbBitmode.SelectedIndexChanged
         ' When row 0 is empty, later rows keep their old colors after a bit-mode change.
         If String.IsNullOrEmpty(SeqDataCol0(0)) Then
             Exit Sub
