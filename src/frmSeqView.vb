@@ -435,7 +435,7 @@ Public Class frmSeqView
 
     Private Sub txtSecDiv_KeyPress(ByVal sender As Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles txtsecDiv.KeyPress
 
-        Dim dblKeyAsc As Short = Asc(eventArgs.KeyChar)
+        Dim KeyAscii As Short = Asc(eventArgs.KeyChar)
 
         ' 入力可能キー制御
 
@@ -451,7 +451,7 @@ Public Class frmSeqView
 
         ' enterキー
 
-        If dblKeyAsc = Keys.Enter Then
+        If KeyAscii = Keys.Enter Then
 
             ' "." が１つの場合入力可とする
 
@@ -526,7 +526,7 @@ Public Class frmSeqView
     '
     Private Sub txtMaxDac_KeyPress(ByVal sender As Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles txtMaxDac.KeyPress
 
-        Dim dblKeyAsc As Short = Asc(eventArgs.KeyChar)
+        Dim KeyAscii As Short = Asc(eventArgs.KeyChar)
 
         Dim intMin As Integer
         Dim intMax As Integer
@@ -545,7 +545,7 @@ Public Class frmSeqView
 
         frmControl.GetDacScale(frmControl.cmbPolar.SelectedIndex, frmControl.cmbBitmode.SelectedIndex, intMin, intMax)
 
-        If dblKeyAsc = Keys.Enter Then
+        If KeyAscii = Keys.Enter Then
 
             ' enterキー
 
@@ -606,7 +606,7 @@ Public Class frmSeqView
     '
     Private Sub txtMinDac_KeyPress(ByVal sender As Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles txtMinDac.KeyPress
 
-        Dim dblKeyAsc As Short = Asc(eventArgs.KeyChar)
+        Dim KeyAscii As Short = Asc(eventArgs.KeyChar)
 
         Dim intMin As Integer
         Dim intMax As Integer
@@ -625,7 +625,7 @@ Public Class frmSeqView
 
         frmControl.GetDacScale(frmControl.cmbPolar.SelectedIndex, frmControl.cmbBitmode.SelectedIndex, intMin, intMax)
 
-        If dblKeyAsc = Keys.Enter Then
+        If KeyAscii = Keys.Enter Then
 
             ' enterキー
 
