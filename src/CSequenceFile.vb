@@ -134,14 +134,13 @@ Public Class CSequenceFile
         Dim enddatanum As Integer
         sp = ","
         Dim sw As StreamWriter = Nothing
-        Dim bin() As Byte = Nothing
         ' One more than the index from Check_Seq_End; the checksum uses the same count, so both
         ' must agree.
         enddatanum = frmControl.Check_Seq_End() + 1
         Try
             Dim encoding As Encoding = encoding.GetEncoding(CsvEncoding)
             ' Summed before the old file is deleted, so a loop count that does not parse leaves it.
-            Dim checkSum As Long = CheckSum_FourBytes(bin)
+            Dim checkSum As Long = CheckSum_FourBytes()
             'ファイルがあるときは削除してから保存
             If File.Exists(filename) Then
                 File.Delete(filename)
@@ -150,19 +149,14 @@ Public Class CSequenceFile
             sw = New StreamWriter(filename, True, encoding)
             'ヘッダー
             sw.WriteLine(FHead + sp)
-            bin = encoding.GetBytes(FHead + sp)
             'ループ回数
             sw.WriteLine(frmControl.txtLoopNum.Text + sp)
-            bin = bin.Concat(encoding.GetBytes(frmControl.txtLoopNum.Text + sp)).ToArray()
             'ビットモード
             sw.WriteLine(frmControl.cmbBitmode.SelectedIndex.ToString + sp)
-            bin = bin.Concat(encoding.GetBytes(frmControl.cmbBitmode.SelectedIndex.ToString + sp)).ToArray()
             '極性
             sw.WriteLine(frmControl.cmbPolar.SelectedIndex.ToString + sp)
-            bin = bin.Concat(encoding.GetBytes(frmControl.cmbPolar.SelectedIndex.ToString + sp)).ToArray()
             'データ数
             sw.WriteLine(enddatanum.ToString + sp)
-            bin = bin.Concat(encoding.GetBytes(enddatanum.ToString + sp)).ToArray()
             'データ
             For i = 0 To enddatanum - 1 Step 1
                 str = ""
@@ -180,12 +174,10 @@ Public Class CSequenceFile
                     str = str + sp
                 End If
                 sw.WriteLine(str)
-                bin = bin.Concat(encoding.GetBytes(str)).ToArray()
             Next
             'チェックサム
             sw.WriteLine(checkSum.ToString("x") + sp)
             Flag = True
-            Exit Try
         Catch ex As Exception
             MessageBox.Show(ex.Message & " SaveEditFile:Exception", Me.GetType.Assembly.GetName.Name, MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
@@ -198,7 +190,7 @@ Public Class CSequenceFile
     ''' Sums the header bytes as big-endian 4-byte words plus every saved value, all taken from the
     ''' form controls.
     ''' </summary>
-    Private Function CheckSum_FourBytes(ByVal bin() As Byte) As Long
+    Private Function CheckSum_FourBytes() As Long
         Dim encoding As Encoding = encoding.GetEncoding(CsvEncoding)
         Dim checkSum As Long
 
