@@ -48,8 +48,7 @@ Public Class CSequenceFile
     ''' </summary>
     Public Function SaveDialog(ByVal initial_directory As String) As String
         Dim Dlg As New SaveFileDialog
-        Dim DialogResult As New DialogResult
-        DialogResult = DialogResult.Cancel
+        Dim DialogResult As DialogResult
         Try
             '初期表示
             Dlg.FileName = "シーケンス動作データ" & System.DateTime.Now.ToString("yyyyMMdd_HHmmss") & ".csv"

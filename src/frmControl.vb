@@ -335,7 +335,6 @@ Public Class frmControl
     ''' <returns>データグリッドビューになにか入力されている行から、有効な行の一番大きいインデックス。有効な行がない場合は-1が返る</returns>
     ''' <remarks></remarks>
     Public Function Check_Seq_End() As Integer
-        Dim k As Integer
         Dim i As Integer = 0
         Dim blnErrNulCol0 As Integer = 0
         Dim blnErrNulCol1 As Integer = 0
@@ -368,8 +367,7 @@ Public Class frmControl
             If i = 100 Then Exit Do
         Loop
         ' Returns -1 when row 0 fails, and 99 when all 100 rows pass.
-        k = i - 1
-        Return k
+        Return i - 1
     End Function
     ''' <summary>
     ''' DataGridView2のスタイル設定
@@ -647,9 +645,7 @@ Public Class frmControl
                             For i = 0 To UBound(ArrayY)
                                 ArrayY(i) = Mid(ArrayY(i), 2)
                             Next
-                            Dim Str As String
-                            Str = String.Join(vbNewLine, ArrayY)
-                            stringTmp = Str
+                            stringTmp = String.Join(vbNewLine, ArrayY)
                         End If
                         'クリップボードへコピー（改行一つ付き）
                         Clipboard.SetText(stringTmp & vbNewLine)
@@ -754,9 +750,7 @@ Public Class frmControl
                                 StrY(i) = Mid(StrY(i), 2)
                             Next
 
-                            Dim strTemp As String
-                            strTemp = String.Join(vbNewLine, StrY)
-                            str = strTemp
+                            str = String.Join(vbNewLine, StrY)
                         End If
                         'クリップボードへコピー（改行一つ付き）
                         'エラーメッセージを回避

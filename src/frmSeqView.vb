@@ -311,7 +311,7 @@ Public Class frmSeqView
         ' For a non-negative value, removing the point and two decimals leaves the digit count,
         ' e.g. 450 gives "450.00" and 3. The maximum becomes 1 followed by that many zeros (1000).
         ' Five digits go straight to intMax, and the result is capped at intMax below.
-        Dim intTmp As Integer = strDacDisp.ToString.Length - 3
+        Dim intTmp As Integer = strDacDisp.Length - 3
 
         Select Case intTmp
 
@@ -348,7 +348,7 @@ Public Class frmSeqView
         Else
             ' Four characters are removed here because of the minus sign, e.g. -35 gives "-35.00",
             ' 2 and then -100. The result is floored at intMin below.
-            intTmp = strDacDisp.ToString.Length - 4
+            intTmp = strDacDisp.Length - 4
 
             Select Case intTmp
 
